@@ -1038,10 +1038,10 @@ Public Class frmSql
         Dim strProperty As String
         strProperty = InputBox(strMessage, mcst_strProgramName).Trim
 
-        ' With an empty or cancelled input no brackets are added, and the assignment below then
+        ' With an empty or cancelled input no braces are added, and the assignment below then
         ' removes any selected text.
         If strProperty.Length > 0 Then
-            strProperty = "[" & strProperty & "]"
+            strProperty = "{" & strProperty & "}"
         End If
 
         'カーソル位置に挿入
@@ -1065,7 +1065,7 @@ Public Class frmSql
         If g_strProperty <> "" Then
             ' Clearing the name means the check above only sees a name that the selection form
             ' sets when it is next shown.
-            txtSQL.SelectedText = "[" & g_strProperty & "]"
+            txtSQL.SelectedText = "{" & g_strProperty & "}"
             g_strProperty = ""
         End If
 
