@@ -563,6 +563,10 @@ Public Class frmSql
         'オープンフラグ
         g_blnOpen = False
 
+        ' Mono's TextBox shows a built-in menu over ContextMenuStrip1 (パラメータ挿入, 既存項目挿入)
+        ' until ContextMenu is cleared. On .NET it is Nothing already.
+        txtSQL.ContextMenu = Nothing
+
         'フォーム初期設定
         msub_setFormInit()
 
