@@ -5,35 +5,51 @@
 Public Module FormTests
     Private Const cst_strTitle As String = "Excel to Excel [zenvavex@localhost/zenvavex]"
 
-    Public Sub TestLogonRelogonAndExit()
-        ' A wrong password shows the server's message and opens nothing.
-        Dim logon As New frmLogon
-        logon.Show()
-        logon.txtUser.Text = cst_strUser
-        logon.txtPassword.Text = "wrong"
-        Dim strMessage As String = Nothing
-        OnDialog(Sub(d) strMessage = Answer(d, DialogResult.OK))
-        logon.btnLogon.PerformClick()
-        Check(True, strMessage.Contains("Access denied"), "message: " & strMessage)
-        Check(False, Application.OpenForms.OfType(Of frmSql)().Any(), "editor opened")
-        logon.Close()
-
-        Dim frm = OpenEditor()
-        Check(cst_strTitle, frm.Text, "title")
-        Check(False, Application.OpenForms.OfType(Of frmLogon)().Any(), "logon still open")
-
-        frm.再ログインRToolStripMenuItem.PerformClick()
-        Check(True, frm.IsDisposed, "editor closed")
-        Dim relogon = Application.OpenForms.OfType(Of frmLogon)().Single()
-        relogon.txtUser.Text = cst_strUser
-        relogon.txtPassword.Text = cst_strPassword
-        relogon.txtDatabase.Text = cst_strDatabase
-        relogon.btnLogon.PerformClick()
-        Dim frmNew = Application.OpenForms.OfType(Of frmSql)().Single()
-        Check(False, frmNew Is frm, "a new editor")
-
-        frmNew.終了QToolStripMenuItem.PerformClick()
+    Public Sub TestStartLogonRelogonAndExit()
+        ' The program's own start: My.Application shows frmLogon and runs while any form is open.
+        ' Each step runs from its own tick, so a loop that ended early leaves it undone.
+        Dim strSteps As String = ""
+        WhenOpen(Function(f) TypeOf f Is frmLogon,
+                 Sub(f)
+                     ' A wrong password shows the server's message and opens nothing.
+                     Dim logon = CType(f, frmLogon)
+                     Dim strMessage As String = Nothing
+                     OnDialog(Sub(d) strMessage = Answer(d, DialogResult.OK))
+                     FillAndLogon(logon, "wrong")
+                     Check(True, strMessage.Contains("Access denied"), "message: " & strMessage)
+                     Check(False, Application.OpenForms.OfType(Of frmSql)().Any(), "editor opened")
+                     FillAndLogon(logon, cst_strPassword)
+                     Check(True, logon.IsDisposed, "logon closed")
+                     strSteps &= "logon,"
+                     WhenOpen(Function(e) TypeOf e Is frmSql,
+                              Sub(e)
+                                  Check(cst_strTitle, e.Text, "title")
+                                  CType(e, frmSql).再ログインRToolStripMenuItem.PerformClick()
+                                  Check(True, e.IsDisposed, "editor closed")
+                                  strSteps &= "relogon,"
+                                  WhenOpen(Function(g) TypeOf g Is frmLogon,
+                                           Sub(g)
+                                               FillAndLogon(CType(g, frmLogon), cst_strPassword)
+                                               strSteps &= "logon,"
+                                               WhenOpen(Function(h) TypeOf h Is frmSql,
+                                                        Sub(h)
+                                                            Check(False, h Is e, "a new editor")
+                                                            CType(h, frmSql).終了QToolStripMenuItem.PerformClick()
+                                                            strSteps &= "exit"
+                                                        End Sub)
+                                           End Sub)
+                              End Sub)
+                 End Sub)
+        Global.ZenvaVex.My.MyProject.Application.Run(New String() {})
+        Check("logon,relogon,logon,exit", strSteps, "steps")
         Check(0, Application.OpenForms.Count, "open forms")
+    End Sub
+
+    Private Sub FillAndLogon(ByVal logon As frmLogon, ByVal strPassword As String)
+        logon.txtUser.Text = cst_strUser
+        logon.txtPassword.Text = strPassword
+        logon.txtDatabase.Text = cst_strDatabase
+        logon.btnLogon.PerformClick()
     End Sub
 
     Public Sub TestNewAsksBeforeDiscardingEdits()

@@ -46,17 +46,24 @@ Module Program
 
     ''' <summary>Acts on the next modal dialog, from a timer that ticks while the handler waits in it.</summary>
     Friend Sub OnDialog(ByVal action As Action(Of Form))
+        WhenOpen(Function(f) f.Modal, action)
+    End Sub
+
+    ''' <summary>Acts on the first open form that matches, from a timer of the running message loop.</summary>
+    Friend Sub WhenOpen(ByVal match As Func(Of Form, Boolean), ByVal action As Action(Of Form))
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
-                Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal)
-                If dialog Is Nothing Then Exit Sub
+                Dim form As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(match)
+                If form Is Nothing Then Exit Sub
                 timer.Stop()
                 Try
-                    action(dialog)
+                    action(form)
                 Catch ex As Exception
                     m_dialogError = ex
-                    dialog.Close()
+                    For Each openForm In Application.OpenForms.Cast(Of Form)().ToList()
+                        openForm.Close()
+                    Next
                 End Try
             End Sub
         m_timers.Add(timer)
