@@ -45,13 +45,6 @@ Public Module FormTests
         Check(0, Application.OpenForms.Count, "open forms")
     End Sub
 
-    Private Sub FillAndLogon(ByVal logon As frmLogon, ByVal strPassword As String)
-        logon.txtUser.Text = cst_strUser
-        logon.txtPassword.Text = strPassword
-        logon.txtDatabase.Text = cst_strDatabase
-        logon.btnLogon.PerformClick()
-    End Sub
-
     Public Sub TestNewAsksBeforeDiscardingEdits()
         Dim frm = OpenEditor()
         frm.txtSQL.Text = "SELECT 1"

@@ -88,12 +88,16 @@ Module Program
     Friend Function OpenEditor() As frmSql
         Dim logon As New frmLogon
         logon.Show()
-        logon.txtUser.Text = cst_strUser
-        logon.txtPassword.Text = cst_strPassword
-        logon.txtDatabase.Text = cst_strDatabase
-        logon.btnLogon.PerformClick()
+        FillAndLogon(logon, cst_strPassword)
         Return Application.OpenForms.OfType(Of frmSql)().Single()
     End Function
+
+    Friend Sub FillAndLogon(ByVal logon As frmLogon, ByVal strPassword As String)
+        logon.txtUser.Text = cst_strUser
+        logon.txtPassword.Text = strPassword
+        logon.txtDatabase.Text = cst_strDatabase
+        logon.btnLogon.PerformClick()
+    End Sub
 
     ''' <summary>Runs Excel出力 and returns what the Excel stand-in wrote to standard output.</summary>
     Friend Function ExportToExcel(ByVal frm As frmSql) As String
