@@ -835,7 +835,7 @@ Public Class frmSql
     ''' <remarks></remarks>
     Private Sub コピーCToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles コピーCToolStripMenuItem.Click
         'コピー
-        Clipboard.SetDataObject(txtSQL.Text)
+        Clipboard.SetDataObject(txtSQL.SelectedText)
     End Sub
 #End Region
 

@@ -101,8 +101,9 @@ Public Module FormTests
 
         frm.全選択AToolStripMenuItem.PerformClick()
         Check(frm.txtSQL.TextLength, frm.txtSQL.SelectionLength, "selected")
+        frm.txtSQL.Select(0, 6)
         frm.コピーCToolStripMenuItem.PerformClick()
-        Check("SELECT * FROM t ", Clipboard.GetText(), "copied")
+        Check("SELECT", Clipboard.GetText(), "copied selection")
     End Sub
 
     Public Sub TestParametersGivenAndSubstituted()
