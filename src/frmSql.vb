@@ -904,8 +904,9 @@ Public Class frmSql
     Private Sub VBソース変換VToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VBソース変換VToolStripMenuItem.Click
         Dim intForeach As Int32
         Dim strText As String
-        ' Every ";" is removed, including any inside literals, not just the trailing one.
-        Dim strSql As String = txtSQL.Text.Trim.Replace(";", "")
+        ' Every ";" is removed, including any inside literals, not just the trailing one. Each " is
+        ' doubled so that it stays inside the VB string literals written below.
+        Dim strSql As String = txtSQL.Text.Trim.Replace(";", "").Replace("""", """""")
         Dim strTranslate() As String
 
         strText = ""

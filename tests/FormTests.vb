@@ -206,14 +206,14 @@ Public Module FormTests
 
     Public Sub TestVbSource()
         Dim frm = OpenEditor()
-        frm.txtSQL.Text = "SELECT *" & vbCrLf & vbCrLf & "FROM t;" & vbCrLf
+        frm.txtSQL.Text = "SELECT *" & vbCrLf & vbCrLf & "FROM t WHERE s = ""一"";" & vbCrLf
         Dim strSource As String = Nothing
         OnDialog(Sub(d)
                      strSource = CType(d, frmVbSource).txtSource.Text
                      d.Close()
                  End Sub)
         frm.VBソース変換VToolStripMenuItem.PerformClick()
-        Check("Dim strSQL As String" & vbCrLf & "strSQL = """"" & vbCrLf & "strSQL += ""SELECT *"" & vbCrLf" & vbCrLf & "strSQL += ""FROM t""" & vbCrLf & "Return strSQL", strSource, "source")
+        Check("Dim strSQL As String" & vbCrLf & "strSQL = """"" & vbCrLf & "strSQL += ""SELECT *"" & vbCrLf" & vbCrLf & "strSQL += ""FROM t WHERE s = """"一""""""" & vbCrLf & "Return strSQL", strSource, "source")
     End Sub
 
     Public Sub TestOptions()
