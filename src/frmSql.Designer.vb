@@ -87,7 +87,7 @@ Partial Class frmSql
         '
         Me.パラメータ挿入AToolStripMenuItem.Name = "パラメータ挿入AToolStripMenuItem"
         Me.パラメータ挿入AToolStripMenuItem.Size = New System.Drawing.Size(158, 22)
-        Me.パラメータ挿入AToolStripMenuItem.Text = "パラメータ挿入(I)"
+        Me.パラメータ挿入AToolStripMenuItem.Text = "パラメータ挿入(&I)"
         '
         '既存項目挿入ToolStripMenuItem
         '
