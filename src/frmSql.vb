@@ -242,7 +242,11 @@ Public Class frmSql
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical)
             Exit Sub
         Finally
-
+            msub_setReleaseComObject(objSheet)
+            msub_setReleaseComObject(objSheets)
+            msub_setReleaseComObject(objBook)
+            msub_setReleaseComObject(objBooks)
+            msub_setReleaseComObject(objApp)
         End Try
     End Sub
 #End Region
