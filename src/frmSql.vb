@@ -122,7 +122,7 @@ Public Class frmSql
             ' it here without a message.
             dataset = clsGetData.gfnc_odsGetData(mfnc_sqlGetTable(), blnSuccessflg)
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, MsgBoxStyle.exclamation)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             Exit Sub
         End Try
 
@@ -192,7 +192,7 @@ Public Class frmSql
             i = 1
 
             For j = 1 To k
-                objSheet.Cells(i, j).value = dataset.Tables(0).Columns(j - 1).ColumnName.ToString.Trim
+                objSheet.Cells(i, j).value = dataset.Tables(0).Columns(j - 1).ColumnName.Trim
                 objSheet.Cells(i, j).Font.Bold = True
             Next
 
@@ -239,7 +239,7 @@ Public Class frmSql
             '------------------------------------------------------------
             objApp.Application.Visible = True
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical)
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
             Exit Sub
         Finally
             msub_setReleaseComObject(objSheet)
